@@ -1,0 +1,4 @@
+Partial Class frmmain
+    Inherits System.Windows.Forms.Form
+
+End Class
