@@ -16,6 +16,7 @@ Public Class ClassCommonValiable
     Public Shared g_FormattedMeasValues As SD010_ZALSALIO.ClassCommonValiable.FormattedMeasValues
     Public Shared g_strFilepath As String
     Public Shared g_strFileName As String
+    Public Shared g_logFilename As String
     Public Shared g_sVisaResource As String()
     Public Shared g_NameOfCountry As String()
     Public Shared g_TestResultLogArray As New ArrayList

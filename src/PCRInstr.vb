@@ -41,6 +41,7 @@ Public Class PCRInstr
 
             ' Opening waits up to 3000 ms for the resource, and no exclusive lock is taken on it.
             instr = rm.Open(sVisaResource, Ivi.Visa.Interop.AccessMode.NO_LOCK, 3000, "")
+            ClassCommonValiable.instrPCR = instr
             ' Reads stop at a line feed (10), which matches the LF that WritePCR and GetQueryInstr
             ' append.
             instr.TerminationCharacter = AscW(Chr(10))

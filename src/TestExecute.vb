@@ -469,4 +469,124 @@ Public Class TestExecute
 
     End Sub
 
+    ''' <summary>
+    ''' The IEC 62301 measurement, on the worker thread: the meter integrates for the measurement
+    ''' time while the readings fill TestResultItems. It ends at that time, on g_AbortTest, or when
+    ''' g_IsMeasuring_IEC62301 is cleared from outside.
+    ''' </summary>
+    Public Sub IEC62301DataMeas()
+
+        g_IsMeasuring_IEC62301 = True
+
+        TestResultItems.StatusLog += "Start measuring (IEC62301)... " + ControlChars.CrLf
+
+        Dim StartTime As Date = Date.Now
+        g_ElapsedTime = Date.Now - StartTime
+
+        Dim TestExecSec As Integer
+        TestExecSec = ((TestParameterItems.MeasTime_hour * 60) + TestParameterItems.MeasTime_min) * 60 + TestParameterItems.MeasTime_sec
+
+        ' The meter integrates over the same time as the measurement.
+        ZALSALIO(0) = TestParameterItems.MeasTime_hour
+        ZALSALIO(1) = TestParameterItems.MeasTime_min
+        ZALSALIO(2) = TestParameterItems.MeasTime_sec
+        ZALSALIO.SetIntegTime()
+        ZALSALIO.IntegStart = True
+
+        TestProgressValue = 0
+
+        Dim PowerSum As Double
+        Dim PowerCount As Integer
+        Dim MaxPow As Double = Double.MinValue
+        Dim MinPow As Double = Double.MaxValue
+
+        While TestExecSec > (Date.Now - StartTime).TotalSeconds And Not g_AbortTest And g_IsMeasuring_IEC62301
+            Threading.Thread.Sleep(500)
+
+            ZALSALIO.GetMeasValues_IEC()
+            ZALSALIO.DoFormatMeasValues()
+
+            ' The Debug menu's overrides replace the reading they name.
+            Dim Pow As Double = If(dbg_g_PowerFrag, dbg_g_Power, ZALSALIO.Power)
+            Dim Curr As Double = If(dbg_g_CurrFrag, dbg_g_Curr, ZALSALIO.Curr)
+            Dim CurrPk As Double = If(dbg_g_CurrPkFrag, dbg_g_CurrPk, ZALSALIO.CurrPk)
+            Dim Volt As Double = If(dbg_g_VoltFrag, dbg_g_Volt, ZALSALIO.Volt)
+
+            If (Curr >= 9.0E+37 Or CurrPk >= 9.0E+37 Or dbg_g_CurrentrangeOccur) And Not g_OverRangeHasOccured Then
+                g_OverRangeHasOccured = True
+                TestResultItems.StatusLog += "Current over-range has occurred. " + Now.ToString("HH:mm:ss") + ControlChars.CrLf
+            End If
+
+            ' Power is shown in the unit the meter's ranges give, e.g. mW with two decimals.
+            Dim Unit As String = g_FormattedMeasValues.strUnit.Power
+            Dim Scaling As Double = 1
+            Select Case Left(Unit, 1)
+                Case "m" : Scaling = 1000
+                Case "k" : Scaling = 1 / 1000
+                Case "M" : Scaling = 1 / 1000000
+            End Select
+            Dim DecPlace As String = "0." & New String("0"c, g_FormattedMeasValues.strUnit.DigitofPower)
+
+            g_ElapsedTime = Date.Now - StartTime
+
+            With TestResultItems
+                .Unit_Power = Unit
+                .Unit_AveragePower = Unit
+                .Unit_ApperentPower = g_FormattedMeasValues.strUnit.VA
+                .MeasTime = g_ElapsedTime
+
+                If Pow >= 9.0E+37 Or Curr >= 9.0E+37 Or Volt >= 9.0E+37 Then
+                    .LastPower = g_FormattedMeasValues.strValue.sPower
+                Else
+                    PowerSum += Pow
+                    PowerCount += 1
+                    MaxPow = Math.Max(MaxPow, Pow)
+                    MinPow = Math.Min(MinPow, Pow)
+
+                    .LastPower = Format(Pow * Scaling, DecPlace)
+                    .MaxPower = Format(MaxPow * Scaling, DecPlace)
+                    .MinPower = Format(MinPow * Scaling, DecPlace)
+                    .AveragePower_Direct_Approach = Format(PowerSum / PowerCount * Scaling, DecPlace)
+
+                    ' Variation is the spread of the readings over their mean, in percent.
+                    If PowerSum <> 0 Then
+                        .Power_Variation = (MaxPow - MinPow) / Math.Abs(PowerSum / PowerCount) * 100
+                    End If
+                    .PowerVariation = .Power_Variation.ToString("0.000")
+                    .PowerVariationStatus = .StableStatus
+
+                    ' FETC? gives no power factor: it is the power over volts times amps.
+                    .ApperentPower = Format(Volt * Curr * Scaling, DecPlace)
+                    If Volt * Curr > 0 Then
+                        .PowerFactor = Format(Pow / (Volt * Curr), "0.0000")
+                    End If
+                End If
+
+                If ZALSALIO.ElapsedIntegTime > 0 Then
+                    .AveragePower_Accumulated_Approach = Format(ZALSALIO.AveragePower * Scaling, DecPlace)
+                End If
+                .AccumulatedPower = g_FormattedMeasValues.strValue.sIntegPow(0)
+                .Unit_AccumulatedPower = g_FormattedMeasValues.strUnit.IntegPow(0)
+            End With
+
+            If TestExecSec > 0 Then
+                TestProgressValue = Math.Min(100, CInt(g_ElapsedTime.TotalSeconds / TestExecSec * 100))
+            End If
+        End While
+
+        ZALSALIO.IntegStart = False
+
+        If g_AbortTest Then
+            TestResultItems.StatusLog += "Measurement is aborted. " + ControlChars.CrLf
+        Else
+            TestResultItems.StatusLog += "Measurement is done. " + ControlChars.CrLf
+        End If
+
+        TestResultItems.testdate = Now()
+        TestProgressValue = 100
+
+        g_IsMeasuring_IEC62301 = False
+
+    End Sub
+
 End Class

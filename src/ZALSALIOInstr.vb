@@ -139,6 +139,7 @@ Public Class ZALSALIOInstr
         Try
             'needs to chage to a normal lock mode For the initial opening operaton.
             instr1 = rm.Open(sVisaResource, Ivi.Visa.Interop.AccessMode.NO_LOCK, 3000, "")
+            ClassCommonValiable.instrZALSALIO = instr1
 
             '  set Resource timeout period
             instr1.Timeout = 3000
@@ -929,7 +930,7 @@ Public Class ZALSALIOInstr
     '   IntegTime(1)    min
     '   IntegTime(2)    sec
     '------------------------------------------------------------------
-    Public Property IntegTime(ByVal index As Integer) As Double
+    Default Public Property IntegTime(ByVal index As Integer) As Double
 
         Get
 

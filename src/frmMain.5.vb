@@ -164,4 +164,12 @@ Partial Public Class frmmain
         dbg_g_VoltFrag = SetVoltToolStripMenuItem.Checked
     End Sub
 
+    Private Sub CmdToolToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CmdToolToolStripMenuItem.Click
+        frmCmdTool.Show()
+    End Sub
+
+    Private Sub SandboxToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SandboxToolStripMenuItem.Click
+        frmSandboxforTesting.Show()
+    End Sub
+
 End Class

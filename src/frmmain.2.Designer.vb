@@ -43,6 +43,8 @@ Partial Class frmmain
         Me.SetCurrentToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SetCurrPkToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SetVoltToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CmdToolToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SandboxToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.btnmenu_Report = New System.Windows.Forms.Button()
         Me.btnmenu_TestExecute = New System.Windows.Forms.Button()
         Me.btnmenu_TestSetting = New System.Windows.Forms.Button()
@@ -374,7 +376,7 @@ Partial Class frmmain
         '
         'DebugToolStripMenuItem
         '
-        Me.DebugToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToJaJPToolStripMenuItem, Me.ToEnUSToolStripMenuItem, Me.DisplayTestToolStripMenuItem, Me.THDMeasureToolStripMenuItem, Me.ClearMySettingToolStripMenuItem, Me.DebugOccurOverCurrent, Me.SetPowerToolStripMenuItem, Me.SetCurrentToolStripMenuItem, Me.SetCurrPkToolStripMenuItem, Me.SetVoltToolStripMenuItem})
+        Me.DebugToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToJaJPToolStripMenuItem, Me.ToEnUSToolStripMenuItem, Me.DisplayTestToolStripMenuItem, Me.THDMeasureToolStripMenuItem, Me.ClearMySettingToolStripMenuItem, Me.DebugOccurOverCurrent, Me.SetPowerToolStripMenuItem, Me.SetCurrentToolStripMenuItem, Me.SetCurrPkToolStripMenuItem, Me.SetVoltToolStripMenuItem, Me.CmdToolToolStripMenuItem, Me.SandboxToolStripMenuItem})
         resources.ApplyResources(Me.DebugToolStripMenuItem, "DebugToolStripMenuItem")
         Me.DebugToolStripMenuItem.Name = "DebugToolStripMenuItem"
         '
@@ -429,6 +431,16 @@ Partial Class frmmain
         '
         Me.SetVoltToolStripMenuItem.Name = "SetVoltToolStripMenuItem"
         resources.ApplyResources(Me.SetVoltToolStripMenuItem, "SetVoltToolStripMenuItem")
+        '
+        'CmdToolToolStripMenuItem
+        '
+        Me.CmdToolToolStripMenuItem.Name = "CmdToolToolStripMenuItem"
+        resources.ApplyResources(Me.CmdToolToolStripMenuItem, "CmdToolToolStripMenuItem")
+        '
+        'SandboxToolStripMenuItem
+        '
+        Me.SandboxToolStripMenuItem.Name = "SandboxToolStripMenuItem"
+        resources.ApplyResources(Me.SandboxToolStripMenuItem, "SandboxToolStripMenuItem")
         '
         'btnmenu_Report
         '

@@ -2,7 +2,7 @@ Partial Public Class frmmain
     Inherits System.Windows.Forms.Form
 
 #Region "Form-level Event Handler"
-    Private Sub frmmain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmmain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim Res As DialogResult
 
         'Standby measurement / warm-up running check
@@ -109,7 +109,7 @@ Partial Public Class frmmain
 
     End Sub
 
-    Private Sub frmmain_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmmain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim i As Integer
 
         ' ReDim(6) gives seven entries, 0 to 6. SetNominal receives the combo index, so reordering

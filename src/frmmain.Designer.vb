@@ -224,6 +224,8 @@ Partial Class frmmain
     Friend WithEvents SetCurrentToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SetCurrPkToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SetVoltToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdToolToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SandboxToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LabelWait As System.Windows.Forms.Label
 
 End Class
