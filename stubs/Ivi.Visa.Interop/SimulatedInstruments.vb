@@ -203,7 +203,7 @@ Namespace Ivi.Visa.Interop
                 Dim limit As Double = IntegCount(0) * 3600 + IntegCount(1) * 60 + IntegCount(2)
                 Dim t As Date = IntegLast
                 While t < now
-                    Dim stepSeconds As Double = Math.Min(0.1, (now - t).TotalSeconds)
+                    Dim stepSeconds As Double = Math.Min(0.1, (now - t).Ticks / TimeSpan.TicksPerSecond)
                     If IntegTimer AndAlso limit > 0 Then stepSeconds = Math.Min(stepSeconds, limit - IntegSeconds)
                     If stepSeconds <= 0 Then
                         IntegRunning = False
@@ -211,7 +211,7 @@ Namespace Ivi.Visa.Interop
                     End If
                     IntegEnergy += PowerAt(t, volt) * stepSeconds / 3600
                     IntegSeconds += stepSeconds
-                    t = t.AddSeconds(stepSeconds)
+                    t = t.AddTicks(Math.Max(1, CLng(stepSeconds * TimeSpan.TicksPerSecond)))
                 End While
             End If
             IntegLast = now

@@ -45,7 +45,7 @@ Namespace Microsoft.Reporting.WinForms
         ''' Writes the page through the callback: "PDF", or "Image" as PNG, or as EMF when the
         ''' device info asks for it.
         ''' </summary>
-        Public Sub Render(ByVal format As String, ByVal deviceInfo As String, ByVal createStream As CreateStreamCallback, ByRef warnings() As Warning)
+        Public Sub Render(ByVal format As String, ByVal deviceInfo As String, ByVal createStream As CreateStreamCallback, <Global.System.Runtime.InteropServices.Out> ByRef warnings() As Warning)
             warnings = New Warning() {}
             Dim emf As Boolean = deviceInfo IsNot Nothing AndAlso deviceInfo.ToUpperInvariant().Contains("<OUTPUTFORMAT>EMF</OUTPUTFORMAT>")
             Dim extension As String = If(format = "PDF", "pdf", If(emf, "emf", "png"))
@@ -119,11 +119,10 @@ Namespace Microsoft.Reporting.WinForms
             page.SetResolution(Dpi, Dpi)
             Using g As Graphics = Graphics.FromImage(page)
                 g.Clear(Color.White)
-                g.PageUnit = GraphicsUnit.Inch
                 g.TextRenderingHint = Text.TextRenderingHint.AntiAlias
                 For Each box In boxes
-                    Using font As New Font(FontFamily.GenericSansSerif, box.Item2, If(box.Item3, FontStyle.Bold, FontStyle.Regular))
-                        g.DrawString(box.Item4, font, Brushes.Black, box.Item1)
+                    Using font As New Font(FontFamily.GenericSansSerif, box.Item2 / 72 * Dpi, If(box.Item3, FontStyle.Bold, FontStyle.Regular), GraphicsUnit.Pixel)
+                        g.DrawString(box.Item4, font, Brushes.Black, New RectangleF(box.Item1.X * Dpi, box.Item1.Y * Dpi, box.Item1.Width * Dpi, box.Item1.Height * Dpi))
                     End Using
                 Next
             End Using
@@ -183,37 +182,45 @@ Namespace Microsoft.Reporting.WinForms
             Dim records As New MemoryStream
             Dim writer As New BinaryWriter(records)
             Dim count As Integer = 0
-            ' a black solid brush as object 1, selected
-            WriteInts(writer, 39, 24, 1, 0, 0, 0) : count += 1
-            WriteInts(writer, 37, 12, 1) : count += 1
-            WriteInts(writer, 19, 12, 1) : count += 1
-            ' the stock null pen
-            writer.Write(37) : writer.Write(12) : writer.Write(&H80000008UI) : count += 1
+            ' the stock null pen; the stock black and white brushes are selected below
+            WriteInts(writer, 19, 12, 1, 37, 12, &H80000008) : count += 2
             For Each box In boxes
                 If box.Item4 = "" Then Continue For
                 Using path As New GraphicsPath, format As New StringFormat
                     Dim rect As New RectangleF(box.Item1.X * Scale, box.Item1.Y * Scale, box.Item1.Width * Scale, box.Item1.Height * Scale)
                     path.AddString(box.Item4, FontFamily.GenericSansSerif, If(box.Item3, FontStyle.Bold, FontStyle.Regular), box.Item2 / 72 * Scale, rect, format)
                     path.Flatten()
-                    If path.PointCount = 0 Then Continue For
-                    Dim pts() As PointF = path.PathPoints
-                    Dim types() As Byte = path.PathTypes
-                    Dim polygons As New List(Of Integer)
-                    For i As Integer = 0 To pts.Length - 1
-                        If (types(i) And 7) = 0 OrElse polygons.Count = 0 Then polygons.Add(0)
-                        polygons(polygons.Count - 1) += 1
+                    ' one polygon a figure; a figure of fewer than three points fills nothing
+                    Dim figures As New List(Of PointF())
+                    Dim figure As New List(Of PointF)
+                    For i As Integer = 0 To path.PointCount - 1
+                        If (path.PathTypes(i) And 7) = 0 AndAlso figure.Count > 0 Then
+                            figures.Add(figure.ToArray())
+                            figure.Clear()
+                        End If
+                        figure.Add(path.PathPoints(i))
                     Next
-                    writer.Write(91) : writer.Write(CInt(32 + 4 * polygons.Count + 4 * pts.Length))
-                    writer.Write(CInt(pts.Min(Function(p) p.X))) : writer.Write(CInt(pts.Min(Function(p) p.Y)))
-                    writer.Write(CInt(pts.Max(Function(p) p.X))) : writer.Write(CInt(pts.Max(Function(p) p.Y)))
-                    writer.Write(polygons.Count) : writer.Write(pts.Length)
-                    For Each n In polygons
-                        writer.Write(n)
+                    figures.Add(figure.ToArray())
+                    figures.RemoveAll(Function(f) f.Length < 3)
+                    If figures.Count = 0 Then Continue For
+                    ' Outlines run one way and the letters' holes the other: the outlines are filled
+                    ' black, then the holes white.
+                    Dim areas = figures.Select(Function(f) Enumerable.Range(0, f.Length).Sum(Function(k) CDbl(f(k).X) * f((k + 1) Mod f.Length).Y - CDbl(f((k + 1) Mod f.Length).X) * f(k).Y)).ToList()
+                    Dim outerSign As Integer = Math.Sign(areas(areas.Select(Function(v) Math.Abs(v)).ToList().IndexOf(areas.Max(Function(v) Math.Abs(v)))))
+                    For Each brush In {&H80000004, &H80000000}
+                        Dim selected = figures.Where(Function(f, k) (Math.Sign(areas(k)) = outerSign) = (brush = &H80000004)).ToList()
+                        If selected.Count = 0 Then Continue For
+                        Dim pts() As PointF = selected.SelectMany(Function(f) f).ToArray()
+                        WriteInts(writer, 37, 12, brush, 91, 32 + 4 * selected.Count + 4 * pts.Length)
+                        WriteInts(writer, CInt(pts.Min(Function(p) p.X)), CInt(pts.Min(Function(p) p.Y)), CInt(pts.Max(Function(p) p.X)), CInt(pts.Max(Function(p) p.Y)), selected.Count, pts.Length)
+                        For Each f In selected
+                            writer.Write(f.Length)
+                        Next
+                        For Each p In pts
+                            writer.Write(CShort(Math.Round(p.X))) : writer.Write(CShort(Math.Round(p.Y)))
+                        Next
+                        count += 2
                     Next
-                    For Each p In pts
-                        writer.Write(CShort(Math.Round(p.X))) : writer.Write(CShort(Math.Round(p.Y)))
-                    Next
-                    count += 1
                 End Using
             Next
             WriteInts(writer, 14, 20, 0, 16, 20) : count += 1
@@ -221,7 +228,7 @@ Namespace Microsoft.Reporting.WinForms
                 WriteInts(header, 1, 88, 0, 0, deviceSize.Width - 1, deviceSize.Height - 1)
                 WriteInts(header, 0, 0, CInt(pageSize.Width * 2540) - 1, CInt(pageSize.Height * 2540) - 1)
                 WriteInts(header, &H464D4520, &H10000, CInt(88 + records.Length), count + 1)
-                header.Write(CShort(2)) : header.Write(CShort(0))
+                header.Write(CShort(1)) : header.Write(CShort(0))
                 WriteInts(header, 0, 0, 0, deviceSize.Width, deviceSize.Height, CInt(pageSize.Width * 25.4), CInt(pageSize.Height * 25.4))
                 records.WriteTo(output)
                 Return output.ToArray()
