@@ -5,6 +5,7 @@
 ''' </summary>
 Public Module UiThread
     Public ReadOnly Answers As New Queue(Of DialogResult)
+    Public ReadOnly FileAnswers As New Queue(Of String)
     Public ReadOnly Shown As New List(Of String)
     Private ReadOnly Started As New Threading.ManualResetEvent(False)
     Private Host As Form
@@ -33,11 +34,23 @@ Public Module UiThread
     Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
         For Each form As Form In Application.OpenForms.Cast(Of Form)().ToArray()
             If Not form.Modal Then Continue For
-            Dim text = form.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            Shown.Add(If(text Is Nothing, form.Text, CStr(text.GetValue(form))))
+            Dim owner As Object = Field(form, "owner")
+            If TypeOf owner Is FileDialog Then
+                ' a file dialog takes the next path, as if typed and accepted
+                DirectCast(Field(owner, "fileNameComboBox"), ComboBox).Text = If(FileAnswers.Count > 0, FileAnswers.Dequeue(), "")
+                DirectCast(Field(owner, "openSaveButton"), Button).PerformClick()
+                Continue For
+            End If
+            Dim text As Object = Field(form, "msgbox_text")
+            Shown.Add(If(text Is Nothing, form.Text, CStr(text)))
             form.DialogResult = If(Answers.Count > 0, Answers.Dequeue(), DialogResult.OK)
         Next
     End Sub
+
+    Private Function Field(ByVal target As Object, ByVal name As String) As Object
+        Dim info = target.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return If(info Is Nothing, Nothing, info.GetValue(target))
+    End Function
 
     ''' <summary>
     ''' Runs the action on the UI thread and rethrows what it throws.
