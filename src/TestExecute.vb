@@ -312,7 +312,7 @@ Public Class TestExecute
                                 MessageBoxButtons.OK, MessageBoxIcon.Error)
 
                 TestResultItems.StatusLog += "FFT Calcurate Error. Power-Quality Chech was aborted." + ControlChars.CrLf
-                If frmmain.rb_testMode_Auto.Checked Then
+                If TestParameterItems.TestMode_Auto Then
                     ZALSALIO.CurrRangeAuto = True
                     TestResultItems.StatusLog += "Auto-ranging is turn on." + ControlChars.CrLf
                 End If

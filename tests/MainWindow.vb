@@ -38,6 +38,7 @@ Public Module MainWindow
     Public Sub ShortTest(ByVal main As frmmain, ByVal seconds As Integer)
         main.rb_testMode_Manual.Checked = True
         main.chkLPF.Checked = False
+        main.chkMeasAfterWarmup.Checked = False
         With TestParameterItems
             .MeasAfterWarmup = False
             .PowerMeter_LPF = False

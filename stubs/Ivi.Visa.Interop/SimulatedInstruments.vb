@@ -118,7 +118,7 @@ Namespace Ivi.Visa.Interop
                 Case "*IDN?" : If Scpi Then Return "SIM," & Model & "," & Serial & "," & Version
                 Case "RANGE" : Range = If(arg = "1", 300, 150)
                 Case "VOLTAGE:RANGE" : Range = Double.Parse(arg, CultureInfo.InvariantCulture)
-                Case "VSET", "VOLT" : Volt = Math.Min(Double.Parse(arg, CultureInfo.InvariantCulture), Range)
+                Case "VSET", "VOLT" : Volt = Double.Parse(arg, CultureInfo.InvariantCulture)
                 Case "FSET", "FREQ" : Freq = Double.Parse(arg, CultureInfo.InvariantCulture)
                 Case "OUT", "OUTP" : Output = OnOff(arg)
                 Case "OUT?", "OUTP?" : Return If(Output, "1", "0")
