@@ -7,8 +7,15 @@ Public Module MainWindow
     Public Const PcrM As String = "ASRL3::INSTR"
 
     Public Function Restart(ByVal meterAddress As String, Optional ByVal pcrAddress As String = "", Optional ByVal series As String = "PCR-M") As frmmain
+        ' The designer's form does not dispose its timers: they are stopped here.
+        For Each old In Application.OpenForms.OfType(Of frmmain)()
+            For Each timer In {old.tmr_Monitor, old.tmr_IEC62301Measure, old.tmr_PQCheck, old.tmr_PQCheck_CountupPgBar_At_GetWaveData}
+                timer.Enabled = False
+            Next
+        Next
         If ZALSALIO.connected Then ZALSALIO.Disconnect()
-        If PCR.connected Then PCR.Output = False : PCR.Disconnect()
+        If PCR.connected Then PCR.Output = False
+        PCR.Disconnect()
         g_IsSavedCondtionFile = True
         g_IsSavedTestResultFile = True
         App.MyProject.Forms.frmmain = Nothing

@@ -25,6 +25,14 @@ Public Module UiThread
                 Started.Set()
                 Application.Run()
             End Sub)
+        ' The windows are disposed before the test runner unloads, so that no finalizer disposes them.
+        AddHandler AppDomain.CurrentDomain.DomainUnload,
+            Sub() Host.Invoke(Sub()
+                                  For Each form As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                                      form.Dispose()
+                                  Next
+                                  Application.ExitThread()
+                              End Sub)
         thread.SetApartmentState(Threading.ApartmentState.STA)
         thread.IsBackground = True
         thread.Start()
