@@ -56,8 +56,13 @@ Public Module UiThread
     End Sub
 
     Private Function Field(ByVal target As Object, ByVal name As String) As Object
-        Dim info = target.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        Return If(info Is Nothing, Nothing, info.GetValue(target))
+        Dim type As Type = target.GetType()
+        While type IsNot Nothing
+            Dim info = type.GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            If info IsNot Nothing Then Return info.GetValue(target)
+            type = type.BaseType
+        End While
+        Return Nothing
     End Function
 
     ''' <summary>
