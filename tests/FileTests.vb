@@ -100,7 +100,7 @@ Public Class FileTests
                     UiThread.FileAnswers.Enqueue(path)
                     main.btnReportExport.PerformClick()
                     Dim bytes = IO.File.ReadAllBytes(path)
-                    Dim head = Text.Encoding.ASCII.GetString(bytes, 0, 4)
+                    Dim head = Text.Encoding.GetEncoding("ISO-8859-1").GetString(bytes, 0, 4)
                     Assert.Contains(head, {"%PDF", ChrW(137) & "PNG"})
                 Next
                 Assert.Equal(2, main.cmbRptExportFormat.Items.Count)

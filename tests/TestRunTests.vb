@@ -23,6 +23,10 @@ Public Class TestRunTests
         UiThread.Run(
             Sub()
                 Dim main = CvcfOn()
+                App.MyProject.Forms.frmConfigsetting.chkConfirmSaveConditionFile.Checked = True
+                g_IsSavedCondtionFile = False
+                UiThread.Answers.Enqueue(DialogResult.OK)
+                UiThread.Answers.Enqueue(DialogResult.No)
                 RunTest(main, 3)
                 With TestResultItems
                     Assert.Equal("OK", .Volt_Status)
@@ -47,7 +51,8 @@ Public Class TestRunTests
                     Assert.InRange(.MeasTime.TotalSeconds, 3, 4)
                     Assert.Contains("Measurement is done.", .StatusLog)
                 End With
-                Assert.Equal({App.Resources.Msg044 & vbCrLf & vbCrLf & App.Resources.Msg0442, App.Resources.Msg018}, UiThread.Shown.ToArray())
+                Assert.Equal({App.Resources.Msg044 & vbCrLf & vbCrLf & App.Resources.Msg0442, App.Resources.Caption_Confirm, App.Resources.Msg018}, UiThread.Shown.ToArray())
+                Assert.False(g_IsSavedCondtionFile)
                 Assert.Equal("Test Start", main.btnTestStartStop.Text)
             End Sub)
     End Sub
