@@ -50,14 +50,16 @@ Namespace Microsoft.Reporting.WinForms
             Dim emf As Boolean = deviceInfo IsNot Nothing AndAlso deviceInfo.ToUpperInvariant().Contains("<OUTPUTFORMAT>EMF</OUTPUTFORMAT>")
             Dim extension As String = If(format = "PDF", "pdf", If(emf, "emf", "png"))
             Dim stream As Stream = createStream("TestReport_1", extension, Nothing, Nothing, True)
-            Dim bytes() As Byte = Render(format, deviceInfo, warnings)
+            Dim bytes() As Byte = Render(extension)
             stream.Write(bytes, 0, bytes.Length)
         End Sub
 
-        Friend Function Render(ByVal format As String, ByVal deviceInfo As String, ByRef warnings() As Warning) As Byte()
-            warnings = New Warning() {}
-            If format = "PDF" Then Return Pdf()
-            If deviceInfo IsNot Nothing AndAlso deviceInfo.ToUpperInvariant().Contains("<OUTPUTFORMAT>EMF</OUTPUTFORMAT>") Then Return Emf()
+        ''' <summary>
+        ''' The page as a file of the given extension: pdf, emf or png.
+        ''' </summary>
+        Friend Function Render(ByVal extension As String) As Byte()
+            If extension = "pdf" Then Return Pdf()
+            If extension = "emf" Then Return Emf()
             Using page As Bitmap = RenderPage(), stream As New MemoryStream
                 page.Save(stream, ImageFormat.Png)
                 Return stream.ToArray()

@@ -71,9 +71,7 @@ Namespace Microsoft.Reporting.WinForms
                 dialog.FileName = "TestReport." & extension.FileExtension
                 Dim result As DialogResult = dialog.ShowDialog()
                 If result = DialogResult.OK Then
-                    Dim warnings() As Warning = Nothing
-                    Dim bytes() As Byte = LocalReport.Render(extension.Name, Nothing, warnings)
-                    IO.File.WriteAllBytes(dialog.FileName, bytes)
+                    IO.File.WriteAllBytes(dialog.FileName, LocalReport.Render(extension.FileExtension))
                 End If
                 Return result
             End Using
