@@ -530,7 +530,12 @@ Partial Public Class frmmain
 
         appPath = Application.StartupPath
         Try
-            System.Diagnostics.Process.Start(appPath + "\" + "SD010-ZALSALIO_Operation_J.pdf")
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                ' Mono cannot shell-execute a document: hand the guide to xdg-open
+                System.Diagnostics.Process.Start("xdg-open", """" + IO.Path.Combine(appPath, "SD010-ZALSALIO_Operation_J.pdf") + """")
+            Else
+                System.Diagnostics.Process.Start(appPath + "\" + "SD010-ZALSALIO_Operation_J.pdf")
+            End If
         Catch ex As Exception
             MessageBox.Show(My.Resources.Msg023, My.Resources.Caption_Error, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -541,7 +546,12 @@ Partial Public Class frmmain
         Dim appPath As String
         appPath = Application.StartupPath
         Try
-            System.Diagnostics.Process.Start(appPath + "\" + "SD010-ZALSALIO_Operation_E.pdf")
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                ' Mono cannot shell-execute a document: hand the guide to xdg-open
+                System.Diagnostics.Process.Start("xdg-open", """" + IO.Path.Combine(appPath, "SD010-ZALSALIO_Operation_E.pdf") + """")
+            Else
+                System.Diagnostics.Process.Start(appPath + "\" + "SD010-ZALSALIO_Operation_E.pdf")
+            End If
         Catch ex As Exception
             MessageBox.Show(My.Resources.Msg024, My.Resources.Caption_Error, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
