@@ -63,15 +63,14 @@ Public Class TestReport
             .ProductDescription = ReportCommentItems.ProductDescription
             .ManufacturerInformation = ReportCommentItems.Detailsofmanufacturer
 
-            ' The value is text. Nothing compares equal to "" in VB, so a missing entry leaves the
-            ' check blank rather than judged.
+            ' The value is text. Nothing compares equal to "" in VB, so a missing entry, like one
+            ' that is not a number, leaves the check blank rather than judged.
             .AmbientTemp = ReportCommentItems.AmbientTemp
-            If .AmbientTemp = "" Then
+            If .AmbientTemp = "" OrElse Not IsNumeric(.AmbientTemp) Then
                 .AmbientTemp_Chk = ""
             Else
-                ' The text is converted to a number for these comparisons, so anything not numeric
-                ' raises a conversion error here. 18 to 28 inclusive passes: "18" and "28" give
-                ' OK, "29" gives NG.
+                ' The text is converted to a number for these comparisons. 18 to 28 inclusive
+                ' passes: "18" and "28" give OK, "29" gives NG.
                 If .AmbientTemp <= 28 And .AmbientTemp >= 18 Then
                     .AmbientTemp_Chk = "OK"
                 Else
@@ -135,8 +134,8 @@ Public Class TestReport
             ' Contains is case-sensitive, so "Unstable" does not match and goes to the second
             ' branch.
             If TestResultItems.StableStatus.Contains("Stable") Then
-                ' Example: 1 h 5 min 9 s gives "01:05:09".
-                .MeasPeriod_Stable = Format(TestResultItems.MeasTime.Hours, "00") & ":" & Format(TestResultItems.MeasTime.Minutes, "00") & ":" & Format(TestResultItems.MeasTime.Seconds, "00")
+                ' Example: 1 h 5 min 9 s gives "01:05:09", and 25 h gives "25:00:00".
+                .MeasPeriod_Stable = Format(Int(TestResultItems.MeasTime.TotalHours), "00") & ":" & Format(TestResultItems.MeasTime.Minutes, "00") & ":" & Format(TestResultItems.MeasTime.Seconds, "00")
                 .MeasPeriod_Unstable = "---"
                 If g_AbortTest = True And g_IsFinishedMeasureing = True Then
                     .MeasPeriod_Stable = .MeasPeriod_Stable & " (Test was interrupted)"
@@ -150,7 +149,7 @@ Public Class TestReport
                 .AveragePower = "---"
             Else
                 .MeasPeriod_Stable = "---"
-                .MeasPeriod_Unstable = Format(TestResultItems.MeasTime.Hours, "00") & ":" & Format(TestResultItems.MeasTime.Minutes, "00") & ":" & Format(TestResultItems.MeasTime.Seconds, "00")
+                .MeasPeriod_Unstable = Format(Int(TestResultItems.MeasTime.TotalHours), "00") & ":" & Format(TestResultItems.MeasTime.Minutes, "00") & ":" & Format(TestResultItems.MeasTime.Seconds, "00")
                 If g_AbortTest = True And g_IsFinishedMeasureing = True Then
                     .MeasPeriod_Unstable = .MeasPeriod_Unstable & " (Test was interrupted)"
                 End If

@@ -16,10 +16,12 @@ Public Class ClassFileLoadSave
     Shared Function LoadFromBinaryFile(ByVal path As String) As Object
         Dim fs As New FileStream(path, FileMode.Open, FileAccess.Read)
         Dim bf As New BinaryFormatter()
-        Dim obj As Object = bf.Deserialize(fs)
-        fs.Close()
-
-        Return obj
+        Try
+            Dim obj As Object = bf.Deserialize(fs)
+            Return obj
+        Finally
+            fs.Close()
+        End Try
     End Function
 
     ''' <summary>
@@ -31,8 +33,11 @@ Public Class ClassFileLoadSave
     Shared Sub SaveToBinaryFile(ByVal obj As Object, ByVal path As String)
         Dim fs As New FileStream(path, FileMode.Create, FileAccess.Write)
         Dim bf As New BinaryFormatter()
-        bf.Serialize(fs, obj)
-        fs.Close()
+        Try
+            bf.Serialize(fs, obj)
+        Finally
+            fs.Close()
+        End Try
     End Sub
 
 
@@ -53,8 +58,9 @@ Public Class ClassFileLoadSave
             objStreamWriter.Close()
 
         Catch ex As Exception
-            ' Close the File
+            ' Close the File, and let the caller know that it was not saved
             objStreamWriter.Close()
+            Throw
         End Try
 
     End Sub

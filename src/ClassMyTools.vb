@@ -51,6 +51,7 @@ Public Class ClassMyTools
                         g.FillRectangle(Brushes.Red, CSng(w * 0.9), 0, CSng((w * ((ProgressValue - 90) / 100)) + 0.5), h)
                 End Select
         End Select
+        g.Dispose()
 
     End Sub
 

@@ -107,7 +107,8 @@ Module FftForAnyLengthTest
         Try
             sw = My.Computer.FileSystem.OpenTextFileWriter(CsvFilePath, False)
         Catch e As Exception
-            ' If the file cannot be opened, nothing is written and no error is shown.
+            ' If the file cannot be opened, nothing is written and the error is shown.
+            MessageBox.Show(e.Message, My.Resources.Caption_Error, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End Try
 
@@ -117,9 +118,9 @@ Module FftForAnyLengthTest
         Dim i As Integer
         For i = 0 To destiSpectre.GetUpperBound(0)
             Dim freq As Double
-            ' The index maps linearly onto 0 to scale - 1. At rate 10000 there are 5000 bins,
-            ' scale is 5000, and freq equals i.
-            freq = (scale - 1) * i / destiSpectre.GetUpperBound(0)
+            ' The index maps linearly onto the bins 0 to scale - 1, and a bin is 1 / (samplingRate
+            ' × 10 µs) Hz wide. At rate 10000 there are 5000 bins, scale is 5000, and freq is 10 × i.
+            freq = (scale - 1) * i / destiSpectre.GetUpperBound(0) / (samplingRate * 1.0 * (10 ^ -5))
             sw.WriteLine(freq & "," & destiSpectre(i))
         Next
 

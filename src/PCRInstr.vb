@@ -151,6 +151,11 @@ Public Class PCRInstr
             ' Every failure, including a model mismatch, ends here. The indicator shows Error, the
             ' user sees the message, and nothing is rethrown.
             cconnected = False
+            ' Close the session this attempt opened, so that a retry does not leave it open.
+            Try
+                instr.Close()
+            Catch
+            End Try
             frmmain.tst_PCROnlineIndicator.Text = "Error"
             frmmain.tst_PCROnlineIndicator.BackColor = Color.OrangeRed
             MessageBox.Show(My.Resources.Resources.Msg002 & vbNewLine & ex.Message, My.Resources.Resources.Caption_Error, MessageBoxButtons.OK, MessageBoxIcon.Error)

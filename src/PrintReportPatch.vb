@@ -41,6 +41,7 @@ Public Class PrintReportPatch
     Private Sub PrintPage(sender As Object, ev As PrintPageEventArgs)
         Dim pageImage As New Metafile(m_streams.Item(m_currentPageIndex))
         ev.Graphics.DrawImage(pageImage, ev.PageBounds)
+        pageImage.Dispose()
         m_currentPageIndex += 1
         ' Printing stops after the last rendered stream.
         ev.HasMorePages = (m_currentPageIndex < m_streams.Count)
@@ -93,8 +94,11 @@ Public Class PrintReportPatch
             Dim printapatch As New PrintReportPatch
             'print
             Dim objToPrint As Object = ReportViewerObjectName.LocalReport
-            printapatch.Run(CType(objToPrint, LocalReport), ps.PrinterName)
-            printapatch.Dispose()
+            Try
+                printapatch.Run(CType(objToPrint, LocalReport), ps.PrinterName)
+            Finally
+                printapatch.Dispose()
+            End Try
         End If
     End Sub
 End Class

@@ -179,7 +179,7 @@ Public Class ZALSALIOInstr
 
             End Select
 
-            Me.WriteZALSALIO("*CLS")     'Clear all Error's
+            instr1.WriteString("*CLS" & vbLf)     'Clear all Error's (WriteZALSALIO sends nothing until connected)
 
             '  identifying the instrument
             str = Me.GetQueryZALSALIO("*IDN?")
@@ -222,6 +222,11 @@ Public Class ZALSALIOInstr
         Catch Ex As Exception
 
             cconnected = False
+            ' Close the session this attempt opened, so that a retry does not leave it open.
+            Try
+                instr1.Close()
+            Catch
+            End Try
 
             'change text and the BACKCOLOR on the statusbar
             frmmain.tst_ZALSALIOOnlineIndicator.Text = "Error"
@@ -297,7 +302,10 @@ Public Class ZALSALIOInstr
             ' Callers test for "" or let the following conversion throw.
             Return ("")
         Finally
-            instr1.UnlockRsrc()
+            Try
+                instr1.UnlockRsrc()
+            Catch
+            End Try
         End Try
 
     End Function
@@ -328,8 +336,8 @@ Public Class ZALSALIOInstr
         '---ZALSALIO1000----
         '       'Added 12.18 according to ZALSALIO specificatiion.
         i = 0
-        ' The Double constants are stored as strings and are later sent as command text, so the
-        ' current culture's decimal separator is used.
+        ' The Double constants are stored as strings in the current culture, as the range combo
+        ' shows them; CurrRangeID sends the range with a point as decimal separator.
         cArrayIRange(i) = 0.005
         i += 1
         cArrayIRange(i) = 0.01
@@ -427,8 +435,8 @@ Public Class ZALSALIOInstr
             str = Split(ss(0), "_")
             ' The first comma field holds the volt and current coefficients, not a sample. That is
             ' why the loop below starts at index 1.
-            Vs_lsb = CDbl(str(0))
-            Is_lsb = CDbl(str(1))
+            Vs_lsb = Convert.ToInt32(str(0), 16) / 65536
+            Is_lsb = Convert.ToInt32(str(1), 16) / 65536
 
             ' The arrays get ss.Length + 1 elements. Index 0 and the last two indexes are never
             ' written and stay 0.
@@ -505,6 +513,7 @@ Public Class ZALSALIOInstr
                     '   waiting for over TimeOut msec
                     '   allow at least TimeOut + TimeOut_margin msec
                     MeasStopwatch.Stop()
+                    instr1.Timeout = 3000
                     Exit Sub
                 End If
             Loop While (qStatus And 16) = &H10
@@ -513,6 +522,7 @@ Public Class ZALSALIOInstr
 
         Catch Ex As Exception
             Console.WriteLine("Public Sub GetMeasValues()で " & Err.ToString & " が発生しました")
+            If instr1 IsNot Nothing Then instr1.Timeout = 3000
         End Try
 
         Try
@@ -588,9 +598,9 @@ Public Class ZALSALIOInstr
 
                 '２分子のインテグ値から平均電力を計算するロジック
                 cAveragePower = cIntegPow * (3600 / cElapsedIntegTime)
-            End If
 
-            cDataValidFrag = True
+                cDataValidFrag = True
+            End If
         Catch ex As Exception
             MessageBox.Show("Error:GetMeasValues_IEC62301Test: " & ex.Message)
         End Try
@@ -644,7 +654,7 @@ Public Class ZALSALIOInstr
             If cCurrRangeAuto = True Then Exit Property
 
             'set the instrument for manual ranging 
-            Me.WriteZALSALIO("SENS:CURR:RANG " & cArrayIRange(cCurrRangeID))
+            Me.WriteZALSALIO("SENS:CURR:RANG " & cCurrRange.ToString(Globalization.CultureInfo.InvariantCulture))
 
         End Set
 
@@ -851,9 +861,8 @@ Public Class ZALSALIOInstr
 
             cRefreshrate = Value
 
-            ' A Double joined with & uses the current culture. On a locale with a comma decimal
-            ' separator, 0.5 is sent as "0,5".
-            Me.WriteZALSALIO("SENS:UPD:CYCL " & cRefreshrate)
+            ' Sent with a point as decimal separator whatever the locale, e.g. "0.5".
+            Me.WriteZALSALIO("SENS:UPD:CYCL " & cRefreshrate.ToString(Globalization.CultureInfo.InvariantCulture))
 
         End Set
 
@@ -1647,17 +1656,18 @@ Public Class ZALSALIOInstr
             If g_FormattedMeasValues.strValue.sVolt = "--Over-- " Then
 
                 ' When power is over range, an estimate is still produced for sPowerAtOverRange.
-                ' It uses the displayed voltage, or 1.3 × the voltage range if voltage is also
-                ' over range. That figure is multiplied by 1.3 × the current range.
-                strVolt = CDbl(ClassCommonValiable.ZALSALIO.VoltRange * 1.3)
+                ' It uses the displayed voltage in volts, or 1.3 × the voltage range (times the PT
+                ' ratio with scaling) if voltage is also over range. That figure is multiplied by
+                ' 1.3 × the current range (times the CT ratio) and shown in the power unit.
+                strVolt = CDbl(ClassCommonValiable.ZALSALIO.VoltRange * 1.3 * If(cVoltScaling, cPtratio, 1))
 
             Else
 
                 Try
-                    ' sVolt is the formatted text, already multiplied by VoltScaling. If it cannot
-                    ' be parsed back, the sentinel value is used and the estimate itself becomes
-                    ' an overrange figure.
-                    strVolt = CDbl(g_FormattedMeasValues.strValue.sVolt)
+                    ' sVolt is the formatted text, already multiplied by VoltScaling, which is
+                    ' divided out again. If it cannot be parsed back, the sentinel value is used
+                    ' and the estimate itself becomes an overrange figure.
+                    strVolt = CDbl(g_FormattedMeasValues.strValue.sVolt) / VoltScaling
 
                 Catch ex As Exception
 
@@ -1668,7 +1678,7 @@ Public Class ZALSALIOInstr
 
             End If
 
-            g_FormattedMeasValues.strValue.sPowerAtOverRange = Format((strVolt * ClassCommonValiable.ZALSALIO.CurrRange * 1.3), DecPlace_Power)
+            g_FormattedMeasValues.strValue.sPowerAtOverRange = Format((strVolt * ClassCommonValiable.ZALSALIO.CurrRange * If(cCurrScaling, cCtRatio, 1) * 1.3 * PowerScaling), DecPlace_Power)
 
         Else
 
@@ -1680,10 +1690,11 @@ Public Class ZALSALIOInstr
 
         Try
             ' VA is not fetched from the instrument. It is worked out here as Volt × Curr, rounded
-            ' to the decimal count picked for the power column. For example, 15.257 V × 2.17661 A
-            ' = 33.20854; with DigitofPower = 3 this becomes 33.209. An overrange sentinel in
-            ' either factor gives a product of at least 9.0E+37, which then shows as "--Over--".
-            cVA = Math.Round(cVolt * cCurr, g_FormattedMeasValues.strUnit.DigitofPower, MidpointRounding.AwayFromZero)    'change from display value to math value.
+            ' to the decimal count picked for the power column in the displayed unit. For example,
+            ' 15.257 V × 2.17661 A = 33.20854; with DigitofPower = 3 in VA this becomes 33.209. An
+            ' overrange sentinel in either factor gives a product of at least 9.0E+37, which then
+            ' shows as "--Over--".
+            cVA = Math.Round(cVolt * cCurr * PowerScaling, g_FormattedMeasValues.strUnit.DigitofPower, MidpointRounding.AwayFromZero) / PowerScaling    'change from display value to math value.
 
         Catch ex As Exception
             cVA = 9.0E+37

@@ -104,11 +104,12 @@ Partial Public Class frmmain
             Dim disp As String = "任意の電力を入力してください"
             Try
                 ' The prompt starts at the live ZALSALIO.Power reading. If the entry is empty or not a
-                ' number, CDbl throws, the error goes only to the console, and the earlier
-                ' dbg_g_Power stays in use while the item stays checked.
+                ' number, CDbl throws, the error goes only to the console, and the item is unchecked
+                ' so that the override stays off.
                 dbg_g_Power = CDbl(InputBox(disp, DefaultResponse:=CStr(ZALSALIO.Power)))
             Catch ex As Exception
                 System.Console.WriteLine("SetPowerToolStripMenuItem_Click: " + ex.Message + vbCrLf)
+                SetPowerToolStripMenuItem.Checked = False
             End Try
         End If
         ' The flag is set from the menu check after both branches, so the two always agree.
@@ -127,6 +128,7 @@ Partial Public Class frmmain
                 dbg_g_Curr = CDbl(InputBox(disp, DefaultResponse:=CStr(ZALSALIO.Curr)))
             Catch ex As Exception
                 System.Console.WriteLine("SetCurrentToolStripMenuItem_Click: " + ex.Message + vbCrLf)
+                SetCurrentToolStripMenuItem.Checked = False
             End Try
         End If
         dbg_g_CurrFrag = SetCurrentToolStripMenuItem.Checked
@@ -143,6 +145,7 @@ Partial Public Class frmmain
                 dbg_g_CurrPk = CDbl(InputBox(disp, DefaultResponse:=CStr(ZALSALIO.CurrPk)))
             Catch ex As Exception
                 System.Console.WriteLine("SetCurrPkToolStripMenuItem_Click: " + ex.Message + vbCrLf)
+                SetCurrPkToolStripMenuItem.Checked = False
             End Try
         End If
         dbg_g_CurrPkFrag = SetCurrPkToolStripMenuItem.Checked
@@ -159,6 +162,7 @@ Partial Public Class frmmain
                 dbg_g_Volt = CDbl(InputBox(disp, DefaultResponse:=CStr(ZALSALIO.Volt)))
             Catch ex As Exception
                 System.Console.WriteLine("SetVoltToolStripMenuItem_Click: " + ex.Message + vbCrLf)
+                SetVoltToolStripMenuItem.Checked = False
             End Try
         End If
         dbg_g_VoltFrag = SetVoltToolStripMenuItem.Checked

@@ -75,11 +75,12 @@ Public Class frmReportComments
             ' Turn full-width characters into half-width ones so CDbl can parse them.
             txtAmbientTemp.Text = StrConv(txtAmbientTemp.Text, VbStrConv.Narrow)
             Try
-                ' Store the parsed number, so "25.50" is kept as "25.5"; on failure the stored
-                ' value stays as it was.
-                ClassCommonValiable.ReportCommentItems.AmbientTemp = CDbl(txtAmbientTemp.Text).ToString
+                ' Put the parsed number back in the box, so "25.50" is kept as "25.5" when OK
+                ' stores it; on failure the box gets the stored value back.
+                txtAmbientTemp.Text = CDbl(txtAmbientTemp.Text).ToString
             Catch ex As Exception
                 popdlg = MessageBox.Show(My.Resources.Resources.Msg025, My.Resources.Resources.Caption_Error, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                txtAmbientTemp.Text = ClassCommonValiable.ReportCommentItems.AmbientTemp
             End Try
 
         End If

@@ -145,6 +145,8 @@ Partial Public Class frmmain
             printingClass.ShowPrintDialog(ReportViewer1)
         Catch ex As Exception
             MessageBox.Show(My.Resources.Msg048, My.Resources.Caption_Error, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            printingClass.Dispose()
         End Try
 
     End Sub
@@ -160,8 +162,13 @@ Partial Public Class frmmain
         If res = System.Windows.Forms.DialogResult.OK Then
             Dim printerSettings As Printing.PrinterSettings = printDialog1.PrinterSettings
             Dim printClass As New PrintReportPatch
-            printClass.Run(ReportViewer1.LocalReport, printerSettings.PrinterName)
-            printClass.Dispose()
+            Try
+                printClass.Run(ReportViewer1.LocalReport, printerSettings.PrinterName)
+            Catch ex As Exception
+                MessageBox.Show(My.Resources.Msg048, My.Resources.Caption_Error, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                printClass.Dispose()
+            End Try
         End If
     End Sub
 
@@ -416,7 +423,7 @@ Partial Public Class frmmain
             .OverwritePrompt = True
             .Filter = "SD010-ZALSALIO TestLog File(*.txt)|*.txt"
             .FileName = g_logFilename
-            .ShowDialog()
+            If .ShowDialog() <> DialogResult.OK Then Exit Sub
         End With
 
         Try
@@ -428,7 +435,6 @@ Partial Public Class frmmain
                 wstr = wstr & txtTestStatusLog.Text
                 ClassFileLoadSave.SavetoTextFile(wstr, SaveFileDialog1.FileName)
                 Me.Text = My.Application.Info.Title & " Ver." & My.Application.Info.Version.ToString & " - " & IO.Path.GetFileName(SaveFileDialog1.FileName) & "-"
-                ClassCommonValiable.g_IsSavedCondtionFile = True
                 g_logFilename = IO.Path.GetFileName(SaveFileDialog1.FileName)
             End If
 

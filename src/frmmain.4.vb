@@ -62,7 +62,7 @@ Partial Public Class frmmain
 
         '-------Warm-up時のみ　レンジ自動選択されている場合、レンジを変更するため追加。-------
         Dim tmpBuffer As String
-        Dim tmpIndex As Integer
+        Dim tmpIndex As Integer = -1
         If rb_testMode_Auto.Checked And g_IsRunning_WarmUp Then
             tmpBuffer = ZALSALIO.GetQueryZALSALIO("SENS:CURR:RANG?")
             If tmpBuffer <> "" Then

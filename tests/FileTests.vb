@@ -72,8 +72,21 @@ Public Class FileTests
                 main.tabmain.SelectedTab = main.TabPage3
                 TestResultItems.StatusLog = "Measurement is done." & vbCrLf
                 main.txtTestStatusLog.Text = TestResultItems.StatusLog
+                ' cancelled, the dialog writes nothing, not even under the name it offered
+                Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "sd010-tests", "cancelled")
+                If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
+                IO.Directory.SetCurrentDirectory(IO.Directory.CreateDirectory(folder).FullName)
+                Dim title = main.Text
+                UiThread.FileAnswers.Enqueue(Nothing)
+                main.btnSaveLog.PerformClick()
+                Assert.Empty(IO.Directory.GetFiles(folder))
+                Assert.Equal(title, main.Text)
+
+                ' the conditions are not saved with the log
+                g_IsSavedCondtionFile = False
                 UiThread.FileAnswers.Enqueue(path)
                 main.btnSaveLog.PerformClick()
+                Assert.False(g_IsSavedCondtionFile)
                 Dim lines = IO.File.ReadAllLines(path, Text.Encoding.GetEncoding("shift_jis"))
                 Assert.Equal("SD010-ZALSALIO Ver." & GetType(frmmain).Assembly.GetName().Version.ToString() & " - log.txt-", lines(0))
                 Assert.Equal("Measurement is done.", lines(1))

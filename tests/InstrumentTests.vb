@@ -72,10 +72,12 @@ Public Class InstrumentTests
                 MainWindow.Restart(MainWindow.Meter)
                 App.MyProject.Forms.frmmain.SandboxToolStripMenuItem.PerformClick()
                 App.MyProject.Forms.frmSandboxforTesting.Button1.PerformClick()
-                Dim spectrum = IO.File.ReadAllLines("destiSpectre.csv").Select(Function(l) Double.Parse(l.Split(","c)(1))).ToList()
+                Dim rows = IO.File.ReadAllLines("destiSpectre.csv").Select(Function(l) l.Split(","c).Select(Function(f) Double.Parse(f)).ToArray()).ToList()
+                Dim spectrum = rows.Select(Function(r) r(1)).ToList()
                 ' 10000 samples are 0.1 s, so bin 5 is 50 Hz and bin 15 is 150 Hz
                 Assert.Equal(5000, spectrum.Count)
                 Assert.Equal(5, spectrum.IndexOf(spectrum.Max()))
+                Assert.Equal(50, rows(5)(0), 6)
                 Assert.InRange(spectrum(15) / spectrum(5), 0.09, 0.11)
                 App.MyProject.Forms.frmSandboxforTesting.Close()
             End Sub)

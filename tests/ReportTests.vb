@@ -100,14 +100,34 @@ Public Class ReportTests
                     Assert.Equal(If(temperature = "29", "NG", "OK"), TestReportItems.Items.AmbientTemp_Chk)
                 Next
 
+                ' OK stores the number as it parsed, and never text that did not parse
+                For Each typed In {"25.50", "25 C"}
+                    main.btnRptCommentEdit2.PerformClick()
+                    comments = App.MyProject.Forms.frmReportComments
+                    comments.txtAmbientTemp.Focus()
+                    comments.txtAmbientTemp.Text = typed
+                    comments.txtBrand.Focus()
+                    comments.btnReportCommentOK.PerformClick()
+                    Assert.Equal("25.5", ReportCommentItems.AmbientTemp)
+                Next
+                ' such text from elsewhere leaves the check blank
+                ReportCommentItems.AmbientTemp = "25 C"
+                TestReportItems.GenerateReport()
+                Assert.Equal("", TestReportItems.Items.AmbientTemp_Chk)
+                ReportCommentItems.AmbientTemp = "25.5"
+
                 g_IsSavedCondtionFile = True
                 main.btnRptCommentEdit2.PerformClick()
                 comments = App.MyProject.Forms.frmReportComments
                 comments.txtRemarks.Text = "draft"
+                comments.txtAmbientTemp.Focus()
+                comments.txtAmbientTemp.Text = "20"
+                comments.txtBrand.Focus()
                 Assert.False(g_IsSavedCondtionFile)
                 comments.btnReportCommentCancel.PerformClick()
                 Assert.True(g_IsSavedCondtionFile)
                 Assert.NotEqual("draft", ReportCommentItems.Remarks)
+                Assert.Equal("25.5", ReportCommentItems.AmbientTemp)
             End Sub)
     End Sub
 

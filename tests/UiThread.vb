@@ -44,9 +44,10 @@ Public Module UiThread
             If Not form.Modal Then Continue For
             Dim owner As Object = Field(form, "owner")
             If TypeOf owner Is FileDialog Then
-                ' a file dialog takes the next path, as if typed and accepted
-                DirectCast(Field(owner, "fileNameComboBox"), ComboBox).Text = If(FileAnswers.Count > 0, FileAnswers.Dequeue(), "")
-                DirectCast(Field(owner, "openSaveButton"), Button).PerformClick()
+                ' a file dialog takes the next path, as if typed and accepted; Nothing cancels it
+                Dim answer As String = If(FileAnswers.Count > 0, FileAnswers.Dequeue(), "")
+                DirectCast(Field(owner, "fileNameComboBox"), ComboBox).Text = answer
+                DirectCast(Field(owner, If(answer Is Nothing, "cancelButton", "openSaveButton")), Button).PerformClick()
                 Continue For
             End If
             Dim text As Object = Field(form, "msgbox_text")

@@ -307,8 +307,10 @@ Namespace Ivi.Visa.Interop
                 Dim h As Double = thd / 100
                 Dim voltPeak As Double = volt * Math.Sqrt(2) / Math.Sqrt(1 + h * h)
                 Dim currPeak As Double = amps * Math.Sqrt(2)
-                Dim vCoef As Double = Math.Max(voltPeak * (1 + h), 0.000001) / 30000
-                Dim iCoef As Double = Math.Max(currPeak, 0.000000001) / 30000
+                ' each coefficient is a 16-bit word over 65536, sent as four hex digits
+                Dim vWord As Integer = Math.Min(65535, Math.Max(1, CInt(Math.Round(voltPeak * (1 + h) / 30000 * 65536))))
+                Dim iWord As Integer = Math.Min(65535, Math.Max(1, CInt(Math.Round(currPeak / 30000 * 65536))))
+                Dim vCoef As Double = vWord / 65536, iCoef As Double = iWord / 65536
                 Dim phase As Double = Math.Acos(PowerFactor)
                 For k As Integer = 0 To points - 1
                     Dim x As Double = 2 * Math.PI * freq * k * 0.00001
@@ -316,7 +318,7 @@ Namespace Ivi.Visa.Interop
                     Dim i As Short = CShort(Math.Round(currPeak * Math.Sin(x - phase) / iCoef))
                     WavePoints.Enqueue(v.ToString("X4") & "_" & i.ToString("X4"))
                 Next
-                text.Append(vCoef.ToString("R", CultureInfo.InvariantCulture)).Append("_").Append(iCoef.ToString("R", CultureInfo.InvariantCulture)).Append(",")
+                text.Append(vWord.ToString("X4")).Append("_").Append(iWord.ToString("X4")).Append(",")
             End If
             Dim count As Integer = Math.Min(ChunkPoints, WavePoints.Count)
             For k As Integer = 1 To count
