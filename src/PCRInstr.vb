@@ -152,10 +152,7 @@ Public Class PCRInstr
             ' user sees the message, and nothing is rethrown.
             cconnected = False
             ' Close the session this attempt opened, so that a retry does not leave it open.
-            Try
-                instr.Close()
-            Catch
-            End Try
+            Disconnect()
             frmmain.tst_PCROnlineIndicator.Text = "Error"
             frmmain.tst_PCROnlineIndicator.BackColor = Color.OrangeRed
             MessageBox.Show(My.Resources.Resources.Msg002 & vbNewLine & ex.Message, My.Resources.Resources.Caption_Error, MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -73,7 +73,7 @@ Public Class FileTests
                 TestResultItems.StatusLog = "Measurement is done." & vbCrLf
                 main.txtTestStatusLog.Text = TestResultItems.StatusLog
                 ' cancelled, the dialog writes nothing, not even under the name it offered
-                Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "sd010-tests", "cancelled")
+                Dim folder = IO.Path.Combine(IO.Path.GetDirectoryName(path), "cancelled")
                 If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
                 IO.Directory.SetCurrentDirectory(IO.Directory.CreateDirectory(folder).FullName)
                 Dim title = main.Text
