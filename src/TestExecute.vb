@@ -43,7 +43,7 @@ Public Class TestExecute
             MsgString &= vbCrLf + My.Resources.Msg0441 + vbCrLf
         End If
 
-        If ZALSALIO.instr1.HardwareInterfaceType() = 4 Then  'Zマークモデル時
+        If ZALSALIO.instr1.HardwareInterfaceType() = Ivi.Visa.Interop.HardwareInterfaceType.INTF_ASRL Then  'Zマークモデル時
         Else
             MsgString &= vbCrLf + My.Resources.Msg0442
         End If

@@ -131,8 +131,8 @@ Public Class ZALSALIOInstr
 
         Dim sStr() As String
         Dim str As String
-        Dim SerialA As Ivi.Visa.Interop.ISerial
-        Dim Serial As Ivi.Visa.Interop.IGpib
+        Dim sSerial As Ivi.Visa.Interop.ISerial
+        Dim iGPIB As Ivi.Visa.Interop.IGpib
 
         ' The session is opened with NO_LOCK and an open timeout of 3000 ms. Exclusive locking is
         ' done per query in GetQueryZALSALIO.
@@ -152,29 +152,29 @@ Public Class ZALSALIOInstr
             '  set for different type
             Select Case instr1.HardwareInterfaceType
 
-                Case Ivi.Visa.Interop.HwInterfaceType.VI_INTF_GPIB
-                    Serial = instr1
+                Case Ivi.Visa.Interop.HardwareInterfaceType.INTF_GPIB
+                    iGPIB = instr1
                     ' Repeat addressing on and unaddressing off apply only to GPIB sessions.
-                    Serial.RepeatAddressingEnabled = True
-                    Serial.UnaddressingEnabled = False
+                    iGPIB.RepeatAddressingEnabled = True
+                    iGPIB.UnaddressingEnabled = False
 
-                Case Ivi.Visa.Interop.HwInterfaceType.VI_INTF_ASRL
-                    SerialA = instr1
+                Case Ivi.Visa.Interop.HardwareInterfaceType.INTF_ASRL
+                    sSerial = instr1
                     ' The serial line is 38400 baud, 8 data bits, no parity, 1 stop bit, with
                     ' XON/XOFF flow control. Frames end on the termination character in both
                     ' directions.
-                    SerialA.BaudRate = 38400
-                    SerialA.DataBits = 8
-                    SerialA.StopBits = Ivi.Visa.Interop.SerialStopBits.ASRL_STOP_ONE
-                    SerialA.Parity = Ivi.Visa.Interop.SerialParity.ASRL_PAR_NONE
-                    SerialA.FlowControl = Ivi.Visa.Interop.SerialFlowControl.ASRL_FLOW_XON_XOFF
-                    SerialA.EndOut = Ivi.Visa.Interop.SerialEndConst.ASRL_END_TERMCHAR
-                    SerialA.EndIn = Ivi.Visa.Interop.SerialEndConst.ASRL_END_TERMCHAR
+                    sSerial.BaudRate = 38400
+                    sSerial.DataBits = 8
+                    sSerial.StopBits = Ivi.Visa.Interop.SerialStopBits.ASRL_STOP_ONE
+                    sSerial.Parity = Ivi.Visa.Interop.SerialParity.ASRL_PAR_NONE
+                    sSerial.FlowControl = Ivi.Visa.Interop.SerialFlowControl.ASRL_FLOW_XON_XOFF
+                    sSerial.EndOut = Ivi.Visa.Interop.SerialEndConst.ASRL_END_TERMCHAR
+                    sSerial.EndIn = Ivi.Visa.Interop.SerialEndConst.ASRL_END_TERMCHAR
 
-                Case Ivi.Visa.Interop.HwInterfaceType.VI_INTF_TCPIP
+                Case Ivi.Visa.Interop.HardwareInterfaceType.INTF_TCPIP
                     Dim tcpip As Ivi.Visa.Interop.ITcpipInstr = instr1
 
-                Case Ivi.Visa.Interop.HwInterfaceType.VI_INTF_USB
+                Case Ivi.Visa.Interop.HardwareInterfaceType.INTF_USB
                     Dim usb As Ivi.Visa.Interop.IUsb = instr1
 
             End Select

@@ -24,7 +24,7 @@ Namespace Ivi.Visa.Interop
                 If key.Equals("resource", StringComparison.OrdinalIgnoreCase) Then
                     ' resource = address, model, interface (GPIB, ASRL, TCPIP, USB), serial, version
                     Dim f() As String = value.Split(","c).Select(Function(s) s.Trim()).ToArray()
-                    Dim intf As Short = CShort([Enum].Parse(GetType(HwInterfaceType), "VI_INTF_" & f(2), True))
+                    Dim intf As Short = CShort([Enum].Parse(GetType(HardwareInterfaceType), "INTF_" & f(2), True))
                     Dim device As SimulatedDevice
                     If f(1).StartsWith("ZALSALIO", StringComparison.OrdinalIgnoreCase) Then
                         device = New SimulatedMeter

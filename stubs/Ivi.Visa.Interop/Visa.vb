@@ -10,13 +10,6 @@ Namespace Ivi.Visa.Interop
         EXCLUSIVE_LOCK = 1
     End Enum
 
-    Public Enum HwInterfaceType As Short
-        VI_INTF_GPIB = 1
-        VI_INTF_ASRL = 4
-        VI_INTF_TCPIP = 6
-        VI_INTF_USB = 7
-    End Enum
-
     Public Enum HardwareInterfaceType As Short
         INTF_GPIB = 1
         INTF_ASRL = 4
