@@ -1,4 +1,0 @@
-Partial Class frmmain
-    Inherits System.Windows.Forms.Form
-
-End Class
