@@ -235,10 +235,10 @@ Public Class ZALSALIOInstr
             ' The VISA error text is matched on the code "80040011", which gets its own message
             ' instead of the raw exception text.
             If Ex.Message.ToString.Contains("80040011") = True Then
-                Dim oRet As DialogResult = MessageBox.Show(My.Resources.Msg001 & vbCrLf & My.Resources.Msg0012, My.Resources.Caption_Error, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show(My.Resources.Msg001 & vbCrLf & My.Resources.Msg0012, My.Resources.Caption_Error, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
             Else
-                Dim oRet As DialogResult = MessageBox.Show(My.Resources.Msg001 & vbCrLf & Ex.Message, My.Resources.Caption_Error, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show(My.Resources.Msg001 & vbCrLf & Ex.Message, My.Resources.Caption_Error, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
             End If
 
@@ -287,16 +287,12 @@ Public Class ZALSALIOInstr
         '
         '   returns string   query response
         '-------------------------------------------------------------
-        Dim Szquery As String
-
         Try
             ' Each query holds an exclusive lock for the whole write and read. This stops another
             ' caller from taking this reply. The lock is waited for up to 1000 ms.
             instr1.LockRsrc(Ivi.Visa.Interop.AccessMode.EXCLUSIVE_LOCK, 1000, "")
             instr1.WriteString(sQuery & vbLf)
-            Szquery = instr1.ReadString(1024)
-
-            Return (Szquery)
+            Return instr1.ReadString(1024)
         Catch Ex As Exception
             ' Every failure, including a timeout or a failed lock, is returned as an empty string.
             ' Callers test for "" or let the following conversion throw.
@@ -378,14 +374,12 @@ Public Class ZALSALIOInstr
         Dim str() As String
         Dim i As Integer
         Dim cltSb As New System.Text.StringBuilder
-        Dim Vs_lsb, Vs_msb As Double    'ZALSALIO Ext value
-        Dim Is_lsb, Is_msb As Double    'ZALSALIO Ext value
+        Dim Vs_lsb As Double    'ZALSALIO Ext value
+        Dim Is_lsb As Double    'ZALSALIO Ext value
 
         ss = New String(0) {}
         str = New String(0) {}
 
-
-        Dim objSFD As New SaveFileDialog
 
         ' The full waveform transfer can take more than 10 seconds. The normal 3000 ms timeout is
         ' restored on both the success and the error paths.
@@ -953,7 +947,7 @@ Public Class ZALSALIOInstr
             ' becomes 2.
             If cIntegTime(index) = value And forcedSetValue = False Then Exit Property
 
-            cIntegTime(index) = CDbl(Value)
+            cIntegTime(index) = Value
 
         End Set
 
@@ -986,8 +980,6 @@ Public Class ZALSALIOInstr
             Return cContinuousMode
         End Get
         Set(ByVal Value As Boolean)
-            Dim i As Integer
-
             ' The command is always sent and then followed by a 500 ms sleep on the calling
             ' thread, even when the value is unchanged. GetMeasValues and GetMeasValues_IEC check
             ' the current value first for this reason.
@@ -1001,8 +993,6 @@ Public Class ZALSALIOInstr
 
             End If
             Sleep(500)
-
-            Exit Property
 
         End Set
 
@@ -1635,7 +1625,7 @@ Public Class ZALSALIOInstr
 
         Else
 
-            g_FormattedMeasValues.strValue.sVolt = Format(CDbl(cVolt * VoltScaling), DecPlace_Volt)
+            g_FormattedMeasValues.strValue.sVolt = Format(cVolt * VoltScaling, DecPlace_Volt)
 
         End If
 
@@ -1645,11 +1635,11 @@ Public Class ZALSALIOInstr
 
         Else
 
-            g_FormattedMeasValues.strValue.sCurr = Format(CDbl((cCurr * CurrScaling)), DecPlace_Curr)   ''12月6日修正
+            g_FormattedMeasValues.strValue.sCurr = Format(cCurr * CurrScaling, DecPlace_Curr)   ''12月6日修正
 
         End If
 
-        Dim strVolt As Double
+        Dim dVolt As Double
         If cPower >= 9.0E+37 Then
 
             g_FormattedMeasValues.strValue.sPower = "--Over-- "
@@ -1659,7 +1649,7 @@ Public Class ZALSALIOInstr
                 ' It uses the displayed voltage in volts, or 1.3 × the voltage range (times the PT
                 ' ratio with scaling) if voltage is also over range. That figure is multiplied by
                 ' 1.3 × the current range (times the CT ratio) and shown in the power unit.
-                strVolt = CDbl(ClassCommonValiable.ZALSALIO.VoltRange * 1.3 * If(cVoltScaling, cPtratio, 1))
+                dVolt = ClassCommonValiable.ZALSALIO.VoltRange * 1.3 * If(cVoltScaling, cPtratio, 1)
 
             Else
 
@@ -1667,22 +1657,22 @@ Public Class ZALSALIOInstr
                     ' sVolt is the formatted text, already multiplied by VoltScaling, which is
                     ' divided out again. If it cannot be parsed back, the sentinel value is used
                     ' and the estimate itself becomes an overrange figure.
-                    strVolt = CDbl(g_FormattedMeasValues.strValue.sVolt) / VoltScaling
+                    dVolt = CDbl(g_FormattedMeasValues.strValue.sVolt) / VoltScaling
 
                 Catch ex As Exception
 
-                    strVolt = 9.9E+37
+                    dVolt = 9.9E+37
 
                 End Try
 
 
             End If
 
-            g_FormattedMeasValues.strValue.sPowerAtOverRange = Format((strVolt * ClassCommonValiable.ZALSALIO.CurrRange * If(cCurrScaling, cCtRatio, 1) * 1.3 * PowerScaling), DecPlace_Power)
+            g_FormattedMeasValues.strValue.sPowerAtOverRange = Format((dVolt * ClassCommonValiable.ZALSALIO.CurrRange * If(cCurrScaling, cCtRatio, 1) * 1.3 * PowerScaling), DecPlace_Power)
 
         Else
 
-            g_FormattedMeasValues.strValue.sPower = Format(CDbl(cPower * PowerScaling), DecPlace_Power)
+            g_FormattedMeasValues.strValue.sPower = Format(cPower * PowerScaling, DecPlace_Power)
             g_FormattedMeasValues.strValue.sPowerAtOverRange = g_FormattedMeasValues.strValue.sPower
 
 
@@ -1706,7 +1696,7 @@ Public Class ZALSALIOInstr
 
 
         Else
-            g_FormattedMeasValues.strValue.sVA = Format(CDbl(cVA * PowerScaling), DecPlace_VA)
+            g_FormattedMeasValues.strValue.sVA = Format(cVA * PowerScaling, DecPlace_VA)
 
         End If
 
@@ -1716,7 +1706,7 @@ Public Class ZALSALIOInstr
             g_FormattedMeasValues.strValue.sPF = "----- "
 
         Else
-            g_FormattedMeasValues.strValue.sPF = Format(CDbl(cPF), DecPlace_PF)
+            g_FormattedMeasValues.strValue.sPF = Format(cPF, DecPlace_PF)
 
         End If
 
@@ -1725,7 +1715,7 @@ Public Class ZALSALIOInstr
             g_FormattedMeasValues.strValue.svar = "--Over-- "
         Else
 
-            g_FormattedMeasValues.strValue.svar = Format(CDbl(Me.cvar * PowerScaling), DecPlace_Power)
+            g_FormattedMeasValues.strValue.svar = Format(Me.cvar * PowerScaling, DecPlace_Power)
 
 
         End If
@@ -1734,7 +1724,7 @@ Public Class ZALSALIOInstr
 
             g_FormattedMeasValues.strValue.sFreq = "----- "
         Else
-            g_FormattedMeasValues.strValue.sFreq = Format(CDbl(cFreq), "0.000")
+            g_FormattedMeasValues.strValue.sFreq = Format(cFreq, "0.000")
 
         End If
 
@@ -1743,7 +1733,7 @@ Public Class ZALSALIOInstr
             g_FormattedMeasValues.strValue.sdeg = "----- "
         Else
 
-            g_FormattedMeasValues.strValue.sdeg = Format(CDbl(cdeg), "0.000")
+            g_FormattedMeasValues.strValue.sdeg = Format(cdeg, "0.000")
 
 
         End If
@@ -1752,7 +1742,7 @@ Public Class ZALSALIOInstr
 
             g_FormattedMeasValues.strValue.sVoltPk = "--Over-- "
         Else
-            g_FormattedMeasValues.strValue.sVoltPk = Format(CDbl(cVoltPk * VoltScaling), DecPlace_Volt)
+            g_FormattedMeasValues.strValue.sVoltPk = Format(cVoltPk * VoltScaling, DecPlace_Volt)
 
 
         End If
@@ -1762,7 +1752,7 @@ Public Class ZALSALIOInstr
             g_FormattedMeasValues.strValue.sCurrPk = "--Over-- "
         Else
 
-            g_FormattedMeasValues.strValue.sCurrPk = Format((CDbl(cCurrPk * CurrScaling)), DecPlace_Curr)   ''12月6日修正
+            g_FormattedMeasValues.strValue.sCurrPk = Format(cCurrPk * CurrScaling, DecPlace_Curr)   ''12月6日修正
 
 
         End If
@@ -1771,7 +1761,7 @@ Public Class ZALSALIOInstr
 
             g_FormattedMeasValues.strValue.sVoltCF = "----- "
         Else
-            g_FormattedMeasValues.strValue.sVoltCF = Format(CDbl(cVoltCF), DecPlace_PF)
+            g_FormattedMeasValues.strValue.sVoltCF = Format(cVoltCF, DecPlace_PF)
 
 
         End If
@@ -1781,7 +1771,7 @@ Public Class ZALSALIOInstr
             g_FormattedMeasValues.strValue.sCurrCF = "----- "
         Else
 
-            g_FormattedMeasValues.strValue.sCurrCF = Format(CDbl(cCurrCF), DecPlace_PF)
+            g_FormattedMeasValues.strValue.sCurrCF = Format(cCurrCF, DecPlace_PF)
 
         End If
 
@@ -1795,7 +1785,7 @@ Public Class ZALSALIOInstr
             g_FormattedMeasValues.strValue.sIntegPow(0) = "--Over-- "
         Else
 
-            g_FormattedMeasValues.strValue.sIntegPow(0) = Format(CDbl(cIntegPow * IntegrMilti.Multiplyer), IntegrMilti.DisplayColumns)
+            g_FormattedMeasValues.strValue.sIntegPow(0) = Format(cIntegPow * IntegrMilti.Multiplyer, IntegrMilti.DisplayColumns)
 
             g_FormattedMeasValues.strUnit.IntegPow(0) = IntegrMilti.prefix & "Wh"
 
