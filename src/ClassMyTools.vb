@@ -5,10 +5,10 @@ Public Class ClassMyTools
     ''' caller must draw it again. ProgressValue is a percent of the control width: 40 on a 200 px
     ''' box fills 80 px.
     ''' </summary>
-    Public Sub MyProgressBar(ByVal PictureboxObjectName As Object, ByVal ProgressValue As Double, ByVal DrawMode As Integer)
-        Dim g As System.Drawing.Graphics = PictureboxObjectName.CreateGraphics
-        Dim w As Integer = PictureboxObjectName.Size.Width
-        Dim h As Integer = PictureboxObjectName.Size.Height
+    Public Sub MyProgressBar(ByVal PictureboxObject As Object, ByVal ProgressValue As Double, ByVal DrawMode As Integer)
+        Dim g As System.Drawing.Graphics = PictureboxObject.CreateGraphics
+        Dim w As Integer = PictureboxObject.Size.Width
+        Dim h As Integer = PictureboxObject.Size.Height
 
         g.Clear(Control.DefaultBackColor)
 
@@ -47,7 +47,7 @@ Public Class ClassMyTools
                         g.FillRectangle(Brushes.Orange, CSng(w * 0.8), 0, CSng((w * ((ProgressValue - 80) / 100)) + 0.5), h)
                     Case Is > 90
                         g.FillRectangle(Brushes.LimeGreen, 0, 0, CSng(w * (ProgressValue / 100)), h)
-                        g.FillRectangle(Brushes.Orange, CSng(w * 0.8), 0, CSng((w * (0.1 / 1)) + 0.5), h)
+                        g.FillRectangle(Brushes.Orange, CSng(w * 0.8), 0, CSng((w * 0.1) + 0.5), h)
                         g.FillRectangle(Brushes.Red, CSng(w * 0.9), 0, CSng((w * ((ProgressValue - 90) / 100)) + 0.5), h)
                 End Select
         End Select

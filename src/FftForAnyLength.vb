@@ -108,8 +108,8 @@ Public Class FftForAnyLength
             l_pre = workBuff(l_lowerIndex)
             l_sub_post = workBuff(l_lowerIndex + 1)
 
-            l_itp.real = (l_sub_post.real - l_pre.real) / 1 * (l_target - l_lowerIndex) + l_pre.real
-            l_itp.imagi = (l_sub_post.imagi - l_pre.imagi) / 1 * (l_target - l_lowerIndex) + l_pre.imagi
+            l_itp.real = (l_sub_post.real - l_pre.real) * (l_target - l_lowerIndex) + l_pre.real
+            l_itp.imagi = (l_sub_post.imagi - l_pre.imagi) * (l_target - l_lowerIndex) + l_pre.imagi
 
             destiSpectre(index) = Math.Sqrt(l_itp.real * l_itp.real + l_itp.imagi * l_itp.imagi) / (sourceWaveLength / 2)
         Next

@@ -44,7 +44,7 @@ Public Class PCRInstr
             ClassCommonValiable.instrPCR = instr
             ' Reads stop at a line feed (10), which matches the LF that WritePCR and GetQueryInstr
             ' append.
-            instr.TerminationCharacter = AscW(Chr(10))
+            instr.TerminationCharacter = &HA
             instr.TerminationCharacterEnabled = True
             instr.SendEndEnabled = True
 
@@ -184,8 +184,7 @@ Public Class PCRInstr
         Try
             instr.WriteString(sQuery & ControlChars.Lf)
             ' At most 1024 bytes are read, so a longer reply is cut off.
-            Dim tempStr As String = instr.ReadString(1024)
-            Return tempStr
+            Return instr.ReadString(1024)
         Catch ex As Exception
             Return ""
         End Try
@@ -260,39 +259,39 @@ Public Class PCRInstr
 
     Public Property Output As Boolean
         Get
-            Dim sDummy As String
+            Dim sReply As String
             ' The getter always queries the device instead of trusting the cache. A reply
             ' containing "0" wins over "1" because it is checked last. An empty reply keeps the
             ' cached value.
             Select Case Me.cPcrSeries
                 Case PCRInstr.PcrSeriesEnum.PCR_L, PCRInstr.PcrSeriesEnum.PCR_W, PCRInstr.PcrSeriesEnum.PCR_LA
-                    sDummy = GetQueryInstr("OUT?")
+                    sReply = GetQueryInstr("OUT?")
                 Case PCRInstr.PcrSeriesEnum.PCR_M, PCRInstr.PcrSeriesEnum.PCR_LE
-                    sDummy = GetQueryInstr("OUTP?")
+                    sReply = GetQueryInstr("OUTP?")
                 Case Else
                     ' This is reached only for a series value outside the enum; the resulting "0"
                     ' reads as off.
-                    sDummy = 0
+                    sReply = 0
             End Select
-            If sDummy.Contains("1") Then Me.cOutput = True
-            If sDummy.Contains("0") Then Me.cOutput = False
+            If sReply.Contains("1") Then Me.cOutput = True
+            If sReply.Contains("0") Then Me.cOutput = False
             Return cOutput
         End Get
         Set(ByVal Value As Boolean)
             ' This follows the same caching and forcedSetValue rule as VoltRange.
             If (Value <> Me.cOutput) Or Me.forcedSetValue Then
                 Me.cOutput = Value
-                Dim sDummy As String
+                Dim sState As String
                 If Value = True Then
-                    sDummy = "ON"
+                    sState = "ON"
                 Else
-                    sDummy = "OFF"
+                    sState = "OFF"
                 End If
                 Select Case Me.cPcrSeries
                     Case PCRInstr.PcrSeriesEnum.PCR_L, PCRInstr.PcrSeriesEnum.PCR_W, PCRInstr.PcrSeriesEnum.PCR_LA
-                        WritePCR("OUT " & sDummy)
+                        WritePCR("OUT " & sState)
                     Case PCRInstr.PcrSeriesEnum.PCR_M, PCRInstr.PcrSeriesEnum.PCR_LE
-                        WritePCR("OUTP " & sDummy)
+                        WritePCR("OUTP " & sState)
                 End Select
             End If
         End Set

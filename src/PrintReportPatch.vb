@@ -85,19 +85,18 @@ Public Class PrintReportPatch
     'Pass the reportviewer object as argument
     'after preview
     '    Ex. [PrintReportPatch.ShowPrintDialog(ReportViewer_ViewVoltageCheck)]
-    Public Sub ShowPrintDialog(ByVal ReportViewerObjectName As Object)
+    Public Sub ShowPrintDialog(ByVal ReportViewerObject As Object)
         Dim pdl As New PrintDialog
         'ShowDialog
         If pdl.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim ps As Printing.PrinterSettings
             ps = pdl.PrinterSettings
-            Dim printapatch As New PrintReportPatch
+            Dim printPatch As New PrintReportPatch
             'print
-            Dim objToPrint As Object = ReportViewerObjectName.LocalReport
             Try
-                printapatch.Run(CType(objToPrint, LocalReport), ps.PrinterName)
+                printPatch.Run(ReportViewerObject.LocalReport, ps.PrinterName)
             Finally
-                printapatch.Dispose()
+                printPatch.Dispose()
             End Try
         End If
     End Sub

@@ -33,7 +33,7 @@ Public Class TestExecute
         frmmain.tmr_PQCheck.Interval = 250
         frmmain.tmr_PQCheck.Enabled = True
 
-        Dim MsgBoxResult As DialogResult
+        Dim dlgResult As DialogResult
         Dim cnt As Integer
 
         Dim MsgString As String
@@ -53,8 +53,8 @@ Public Class TestExecute
 
         ' Asks to save only when the option is checked and the condition file is unsaved.
         If frmConfigsetting.chkConfirmSaveConditionFile.Checked And g_IsSavedCondtionFile = False Then
-            MsgBoxResult = Dialog_confirmSaveConfigFile.ShowDialog()
-            If MsgBoxResult = DialogResult.Yes Then
+            dlgResult = Dialog_confirmSaveConfigFile.ShowDialog()
+            If dlgResult = DialogResult.Yes Then
                 frmmain.SaveConditionFile()
             End If
         End If
@@ -62,9 +62,9 @@ Public Class TestExecute
 
         'connect check 
         If PCR.Output = False And PCR.connected = True Then
-            MsgBoxResult = MessageBox.Show(My.Resources.Msg042, _
+            dlgResult = MessageBox.Show(My.Resources.Msg042, _
                 My.Resources.Caption_Confirm, MessageBoxButtons.YesNo, MessageBoxIcon.Information)
-            If MsgBoxResult = DialogResult.Yes Then
+            If dlgResult = DialogResult.Yes Then
                 TestResultItems.StatusLog += "CVCF is turned on." + ControlChars.CrLf
                 TestResultItems.StatusLog += "Waiting for stabilize of CVCF voltage...."
                 frmmain.CVCF_OutputOn(True)
@@ -99,9 +99,9 @@ Public Class TestExecute
 
         ' When the supply is connected and its output is already on, no settling wait happens.
         If PCR.connected = False Then
-            MsgBoxResult = MessageBox.Show(My.Resources.Msg0421, _
+            dlgResult = MessageBox.Show(My.Resources.Msg0421, _
                 My.Resources.Caption_Confirm, MessageBoxButtons.YesNo, MessageBoxIcon.Information)
-            If MsgBoxResult = DialogResult.Yes Then
+            If dlgResult = DialogResult.Yes Then
                 TestResultItems.StatusLog += "Waiting for stabilize of CVCF voltage...."
                 While cnt < 200
                     Threading.Thread.Sleep(100)
@@ -276,7 +276,7 @@ Public Class TestExecute
         '***************************************
         'Measure THD-V
         '***************************************
-        Dim MeasSpuctr As Double()
+        Dim MeasSpectrum As Double()
         Dim TmpThdV As Double
 
         If g_debugTHDMeas = True Then
@@ -296,7 +296,7 @@ Public Class TestExecute
             slen = CInt(1 / MeasFreq.Average / 0.00001) * 5
             ' The spectrum has half as many bins as there are samples. For 10000 samples that is
             ' 5000 bins, indexes 0 to 4999.
-            ReDim MeasSpuctr((CInt(slen / 2) - 1))
+            ReDim MeasSpectrum((CInt(slen / 2) - 1))
 
             Dim myFFT As New FftForAnyLength
 
@@ -304,7 +304,7 @@ Public Class TestExecute
 
             Try
                 myFFT.destiSpectreLengthLimit = slen / 2
-                myFFT.calcurate(WaveV, slen, MeasSpuctr, MeasSpuctr.Length)
+                myFFT.calcurate(WaveV, slen, MeasSpectrum, MeasSpectrum.Length)
             Catch ex As Exception
                 ' Leaves with g_IsErr_PQCheck set and THD-V at the 999.99 marker. The summary
                 ' lines and the LPF step below are not reached.
@@ -336,12 +336,12 @@ Public Class TestExecute
             ' With a five-cycle window, bin k is k/5 of the fundamental, so bins 10 to 65 in steps
             ' of 5 are harmonics 2 to 13. At 50 Hz that is 100 Hz to 650 Hz.
             For cnt2 = 10 To 65 Step 5
-                tmpsum = tmpsum + (MeasSpuctr(cnt2) ^ 2) ' THD-V
+                tmpsum = tmpsum + (MeasSpectrum(cnt2) ^ 2) ' THD-V
             Next
 
             ' Bin 5 is the fundamental. The result is the root-sum-square of harmonics 2 to 13
             ' over the fundamental, shown below as a percent against THD_V_LImit.
-            TmpThdV = Math.Sqrt(tmpsum) / MeasSpuctr(5)
+            TmpThdV = Math.Sqrt(tmpsum) / MeasSpectrum(5)
             TestResultItems.THD_V_Worst = (Math.Round(TmpThdV * 100, 2, MidpointRounding.AwayFromZero))
 
         Else

@@ -241,9 +241,9 @@ Public Class frmConfigsetting
             cmbCvcfSeries.Items.Add("PCR-M")
             cmbCvcfSeries.Items.Add("PCR-LE")
 
-            ' Index 3 is "PCR-M". Setting it raises SelectedIndexChanged, which also updates
+            ' PCR_M's index is "PCR-M". Setting it raises SelectedIndexChanged, which also updates
             ' PCR.PCRSeries.
-            cmbCvcfSeries.SelectedIndex = 3
+            cmbCvcfSeries.SelectedIndex = PCRInstr.PcrSeriesEnum.PCR_M
 
             ' With one address, both lists select the same entry, and connecting with the AC
             ' source is then refused at the same-resource check. With two or more, the power meter

@@ -69,7 +69,6 @@ Public Class frmReportComments
     End Sub
 
     Private Sub txtAmbientTemp_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtAmbientTemp.LostFocus
-        Dim popdlg As DialogResult
         ' An empty box is allowed and is not checked.
         If txtAmbientTemp.Text <> "" Then
             ' Turn full-width characters into half-width ones so CDbl can parse them.
@@ -79,7 +78,7 @@ Public Class frmReportComments
                 ' stores it; on failure the box gets the stored value back.
                 txtAmbientTemp.Text = CDbl(txtAmbientTemp.Text).ToString
             Catch ex As Exception
-                popdlg = MessageBox.Show(My.Resources.Resources.Msg025, My.Resources.Resources.Caption_Error, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show(My.Resources.Resources.Msg025, My.Resources.Resources.Caption_Error, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 txtAmbientTemp.Text = ClassCommonValiable.ReportCommentItems.AmbientTemp
             End Try
 

@@ -221,14 +221,14 @@ Partial Public Class frmmain
 
     Public Sub SaveConditionFile()
 
-        Static g_ConfigFileName As String
+        Static ConditionFileName As String
         Dim dlgResult As DialogResult
         Dim conditionToSave As ConditionFile
 
         Backup_frmmain_Tab2()
 
-        If g_ConfigFileName = "" Then
-            g_ConfigFileName = "Untitled"
+        If ConditionFileName = "" Then
+            ConditionFileName = "Untitled"
         End If
 
 
@@ -245,7 +245,7 @@ Partial Public Class frmmain
             .DefaultExt = "cnd"
             .OverwritePrompt = True
             .Filter = "SD010-ZALSALIO TestCondition File(*.cnd)|*.cnd"
-            .FileName = g_ConfigFileName
+            .FileName = ConditionFileName
 
             dlgResult = .ShowDialog()
         End With
@@ -257,7 +257,7 @@ Partial Public Class frmmain
                 Me.Text = My.Application.Info.Title & " Ver." & My.Application.Info.Version.ToString & " - " & System.IO.Path.GetFileName(SaveFileDialog1.FileName) & "-"
                 g_IsSavedCondtionFile = True
 
-                g_ConfigFileName = System.IO.Path.GetFileName(SaveFileDialog1.FileName)
+                ConditionFileName = System.IO.Path.GetFileName(SaveFileDialog1.FileName)
 
             End If
         Catch ex As Exception
@@ -268,16 +268,11 @@ Partial Public Class frmmain
 
     Public Sub LoadConditionFile()
 
-        Static g_ConfigFileName As String
+        Static ConditionFileName As String
         Dim tmpConditionFile As ConditionFile
         Dim dlgResult As DialogResult
 
         tmpConditionFile = New ConditionFile
-
-
-        If g_ConfigFileName = "" Then
-            g_ConfigFileName = ""
-        End If
 
 
         If PCR.Output = True Then
@@ -295,7 +290,7 @@ Partial Public Class frmmain
             .AddExtension = True
             .DefaultExt = "cnd"
             .Filter = "SD010-ZALSALIO TestCondition File(*.cnd)|*.cnd"
-            .FileName = g_ConfigFileName
+            .FileName = ConditionFileName
 
         End With
 
@@ -312,7 +307,7 @@ Partial Public Class frmmain
                 TestParameterItems = tmpConditionFile.Testconditions
                 ReportCommentItems = tmpConditionFile.ReportComments
 
-                g_ConfigFileName = System.IO.Path.GetFileName(OpenFileDialog1.FileName)
+                ConditionFileName = System.IO.Path.GetFileName(OpenFileDialog1.FileName)
                 g_IsloadingConfigFile = True
 
                 Restore_frmmain_Tab2()
@@ -419,24 +414,19 @@ Partial Public Class frmmain
 
     Public Sub LoadResultFile()
 
-        Static g_ConfigFileName As String
-        Dim newResultfFile As TestResultFile
+        Static ResultFileName As String
+        Dim newResultFile As TestResultFile
         Dim tmpConditionFile As ConditionFile
         Dim dlgResult As DialogResult
 
         tmpConditionFile = New ConditionFile
-        newResultfFile = New TestResultFile
-
-
-        If g_ConfigFileName = "" Then
-            g_ConfigFileName = ""
-        End If
+        newResultFile = New TestResultFile
 
         With OpenFileDialog1
             .AddExtension = True
             .DefaultExt = "trf"
             .Filter = "SD010-ZALSALIO TestResult File(*.trf)|*.trf"
-            .FileName = g_ConfigFileName
+            .FileName = ResultFileName
         End With
 
         If PCR.Output = True Then
@@ -459,13 +449,13 @@ Partial Public Class frmmain
 
                 tmr_Monitor.Enabled = False
 
-                newResultfFile = LoadFromBinaryFile(OpenFileDialog1.FileName)
+                newResultFile = LoadFromBinaryFile(OpenFileDialog1.FileName)
 
                 Me.Text = My.Application.Info.Title & " Ver." & My.Application.Info.Version.ToString & " - " & System.IO.Path.GetFileName(OpenFileDialog1.FileName) & "-"
-                TestParameterItems = newResultfFile.Settings.Testconditions
-                ReportCommentItems = newResultfFile.Settings.ReportComments
-                TestResultItems = newResultfFile.Results
-                g_ConfigFileName = System.IO.Path.GetFileName(OpenFileDialog1.FileName)
+                TestParameterItems = newResultFile.Settings.Testconditions
+                ReportCommentItems = newResultFile.Settings.ReportComments
+                TestResultItems = newResultFile.Results
+                ResultFileName = System.IO.Path.GetFileName(OpenFileDialog1.FileName)
                 Restore_frmmain_Tab2()
 
                 GUI_OfflineMode(ZALSALIO.connected, g_disabledTestFlag)
@@ -489,10 +479,8 @@ Partial Public Class frmmain
     End Sub
 
     Private Sub btnReportExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReportExport.Click
-        Dim rtDlgResult As DialogResult
-
         Try
-            rtDlgResult = ReportViewer1.ExportDialog(ReportViewer1.LocalReport.ListRenderingExtensions(cmbRptExportFormat.SelectedIndex))
+            ReportViewer1.ExportDialog(ReportViewer1.LocalReport.ListRenderingExtensions(cmbRptExportFormat.SelectedIndex))
         Catch ex As Exception
             MessageBox.Show(My.Resources.Msg047, My.Resources.Caption_Error, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

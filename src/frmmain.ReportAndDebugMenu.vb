@@ -22,9 +22,7 @@ Partial Public Class frmmain
             Case DialogResult.Cancel
                 '何もしない
             Case Else
-                Dim errmsh2 As String = My.Resources.Msg_InternalError002
-                Dim caption2 As String = My.Resources.Caption_InternalError
-                MessageBox.Show(errmsh2, caption2, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show(My.Resources.Msg_InternalError002, My.Resources.Caption_InternalError, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Select
 
     End Sub
