@@ -44,7 +44,7 @@ Partial Public Class frmmain
     End Sub
 
 
-    Private Sub tmr_TestExecGUI_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmr_IEC62301Measure.Tick
+    Private Sub tmr_IEC62301Measure_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmr_IEC62301Measure.Tick
 
 
         If g_IsMeasuring_IEC62301 = True Then
@@ -488,7 +488,7 @@ Partial Public Class frmmain
 
     End Sub
 
-    Private Sub tmr_CountUpProgressInGettingWaveData_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmr_PQCheck_CountupPgBar_At_GetWaveData.Tick
+    Private Sub tmr_PQCheck_CountupPgBar_At_GetWaveData_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmr_PQCheck_CountupPgBar_At_GetWaveData.Tick
         If TestProgressValue <= 99 Then
             TestProgressValue += 1
         End If

@@ -230,7 +230,7 @@ Partial Public Class frmmain
 
     End Sub
 
-    Private Sub btn_StartNewMeas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Main_StartNewMeas.Click
+    Private Sub btn_Main_StartNewMeas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Main_StartNewMeas.Click
         ' In offline mode the user must confirm leaving it before the settings tab is shown.
         If ClassCommonValiable.g_disabledTestFlag Then
             Dim ans As DialogResult
@@ -283,7 +283,7 @@ Partial Public Class frmmain
         End If
     End Sub
 
-    Private Sub tmr_TestSettingGUI_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmr_Monitor.Tick
+    Private Sub tmr_Monitor_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmr_Monitor.Tick
         Dim SClass As New ClassMyTools
         Dim value As Double
         Dim Unit As Double
@@ -546,7 +546,7 @@ Partial Public Class frmmain
 
 
     End Sub
-    Private Sub tmr_PowerSupplyContdition_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmr_PQCheck.Tick
+    Private Sub tmr_PQCheck_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmr_PQCheck.Tick
 
         '"Wave Form Get - Waiting for Reply 時は disable 'frmmain.vb->BgWork_IEC62301Measure_DoWork Thred から Waveform Get を起動しEnable
 
